@@ -131,7 +131,7 @@ Partial Class frmMain
         Me.lblCurrentSize2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lblCurrentSize2.Location = New System.Drawing.Point(400, 182)
         Me.lblCurrentSize2.Name = "lblCurrentSize2"
-        Me.lblCurrentSize2.Size = New System.Drawing.Size(198, 12)
+        Me.lblCurrentSize2.Size = New System.Drawing.Size(198, 16)
         Me.lblCurrentSize2.TabIndex = 37
         Me.lblCurrentSize2.Text = "<size>"
         '
@@ -252,7 +252,7 @@ Partial Class frmMain
         Me.LinkLabel1.Font = New System.Drawing.Font("Microsoft Sans Serif", 24.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.LinkLabel1.Location = New System.Drawing.Point(8, 392)
         Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(264, 32)
+        Me.LinkLabel1.Size = New System.Drawing.Size(264, 40)
         Me.LinkLabel1.TabIndex = 47
         Me.LinkLabel1.TabStop = True
         Me.LinkLabel1.Text = "www.resizer-vendor.example"

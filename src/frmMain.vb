@@ -25,6 +25,10 @@ Public Class frmMain
         Dim dirinpath As String
         Dim pippo As String = txtINpath.Text
         FromFile(pippo)
+        If img Is Nothing Then
+            Button1.Enabled = False
+            Exit Sub
+        End If
         Application.DoEvents()
         dirinpath = pippo
         Application.DoEvents()
@@ -114,6 +118,7 @@ Public Class frmMain
             End If
             lblCurrentSize.Text = "Current Size: " & UBound(img_b) & "Bytes (" & img.Width & "x" & img.Height & ")"
         Catch
+            img = Nothing
             lblCurrentSize.Text = "Error"
         End Try
     End Sub
