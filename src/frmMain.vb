@@ -93,15 +93,15 @@ Public Class frmMain
         fs.Close()
     End Sub
     Private Sub FromFile(ByVal filename As String)
-        ' The file is read into memory and closed before decoding, so it is not held open while
-        ' the image lives; the MemoryStream stays open because the Bitmap keeps reading from it.
-        Dim fs As New FileStream(filename, FileMode.Open, FileAccess.Read)
-        ' A VB array bound is the last index, so this holds fs.Length + 1 bytes and UBound(img_b)
-        ' equals the file length used in the size test below.
-        Dim img_b(CInt(fs.Length)) As Byte
-        fs.Read(img_b, 0, CInt(fs.Length))
-        fs.Close()
         Try
+            ' The file is read into memory and closed before decoding, so it is not held open while
+            ' the image lives; the MemoryStream stays open because the Bitmap keeps reading from it.
+            Dim fs As New FileStream(filename, FileMode.Open, FileAccess.Read)
+            ' A VB array bound is the last index, so this holds fs.Length + 1 bytes and UBound(img_b)
+            ' equals the file length used in the size test below.
+            Dim img_b(CInt(fs.Length)) As Byte
+            fs.Read(img_b, 0, CInt(fs.Length))
+            fs.Close()
             ' img stays the unstamped original; only the copy shown in picPhoto gets the logo, so
             ' Reduce stamps it once.
             img = CType(Bitmap.FromStream(New MemoryStream(img_b)), Bitmap)
@@ -115,6 +115,8 @@ Public Class frmMain
             picPhoto.Image = result_bm
             If (UBound(img_b) >= 33000) Then
                 lblCurrentSize.ForeColor = Color.Red
+            Else
+                lblCurrentSize.ForeColor = SystemColors.ControlText
             End If
             lblCurrentSize.Text = "Current Size: " & UBound(img_b) & "Bytes (" & img.Width & "x" & img.Height & ")"
         Catch
@@ -145,6 +147,7 @@ Public Class frmMain
         'draw on result_bm
         result_gr = Graphics.FromImage(result_bm)
         result_gr.DrawImage(watermark_bm, x, y)
+        result_gr.Dispose()
     End Sub
 
     Private Sub txtINpath_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtINpath.TextChanged
@@ -165,8 +168,8 @@ Public Class frmMain
 
     Private Sub TrackBar1_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
         ' The track bar runs 3 to 30, giving factors 0.1 to 1.0; its default of 15 gives 0.5, the
-        ' text box's default.
-        txtRedFactor.Text = TrackBar1.Value / 30
+        ' text box's default. Written with en-US rules, as btnGo_Click reads it.
+        txtRedFactor.Text = (TrackBar1.Value / 30).ToString(New System.Globalization.CultureInfo("EN-us"))
     End Sub
 
     Private Sub lblName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -179,6 +182,9 @@ Public Class frmMain
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         With SaveFileDialog1
+            ' Only the extension is replaced, so a folder or name holding those letters is kept.
+            Dim stem As String = txtINpath.Text.Substring(0, txtINpath.Text.Length - Path.GetExtension(txtINpath.Text).Length)
+            txtINpath.Text = Path.GetExtension(txtINpath.Text)
             ' String.Replace is case-sensitive, hence one call per spelling of the extension.
             txtINpath.Text = txtINpath.Text.Replace("bmp", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("Bmp", "jpg")
@@ -187,6 +193,7 @@ Public Class frmMain
             txtINpath.Text = txtINpath.Text.Replace("bMp", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("bmP", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("bMP", "jpg")
+            txtINpath.Text = txtINpath.Text.Replace("BmP", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("gif", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("Gif", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("GIF", "jpg")
@@ -194,6 +201,8 @@ Public Class frmMain
             txtINpath.Text = txtINpath.Text.Replace("gIf", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("giF", "jpg")
             txtINpath.Text = txtINpath.Text.Replace("gIF", "jpg")
+            txtINpath.Text = txtINpath.Text.Replace("GiF", "jpg")
+            txtINpath.Text = stem & txtINpath.Text
             .FileName = txtINpath.Text
             .Filter = "All Image Files (*.bmp, *.gif, *.jpg)|*.bmp;*.gif;*.jpg|Bmp Files (*.bmp)|*.bmp|Gif Files (*.gif)|*.gif|Jpeg Files (*.jpg)|*.jpg"
 

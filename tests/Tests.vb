@@ -26,7 +26,7 @@ Module Tests
         Run("Exit ends the program", AddressOf TestExit)
         Run("sizes show red from 33000 bytes, the reduction's green below", AddressOf TestSizeColours)
         Run("an empty path shows the error message and loads nothing", AddressOf TestEmptyPath)
-        Run("a file that is no picture shows Error and resizes nothing", AddressOf TestNotAPicture)
+        Run("a file that is no picture, or none at all, shows Error and resizes nothing", AddressOf TestNotAPicture)
         Run("Cancel in the save dialog writes nothing and resets the window", AddressOf TestSaveCancel)
         Console.WriteLine(passed & " passed, " & failed & " failed")
         Return If(failed = 0, 0, 1)
@@ -171,13 +171,20 @@ Module Tests
         Expect(Find(Of Button)("btnGo").Enabled, "Load + Resize enabled")
     End Sub
 
+    ' On a machine whose culture writes a decimal comma.
     Sub TestFactor()
-        Dim bar = Find(Of TrackBar)("TrackBar1")
-        bar.Value = 6
-        GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {EventArgs.Empty})
-        Expect(Find(Of TextBox)("txtRedFactor").Text = "0.2", "factor 6 / 30")
-        Load(Picture("factor.bmp", 400, 300))
-        Expect(Find(Of PictureBox)("PictureBox1").Image.Size = New Size(80, 60), "400 x 300 scaled to 80 x 60")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim bar = Find(Of TrackBar)("TrackBar1")
+            bar.Value = 6
+            GetType(TrackBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bar, {EventArgs.Empty})
+            Expect(Find(Of TextBox)("txtRedFactor").Text = "0.2", "factor 6 / 30")
+            Load(Picture("factor.bmp", 400, 300))
+            Expect(Find(Of PictureBox)("PictureBox1").Image.Size = New Size(80, 60), "400 x 300 scaled to 80 x 60")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     Sub TestLoadResize()
@@ -266,12 +273,14 @@ Module Tests
     Sub TestNotAPicture()
         Dim bad = Path.Combine(folder, "bad.jpg")
         File.WriteAllText(bad, "no picture")
-        For Each first In {Nothing, Picture("good.bmp", 400, 300)}
-            If first IsNot Nothing Then Load(first)
-            Dim shown = Find(Of PictureBox)("PictureBox1").Image
-            Load(bad)
-            Expect(Find(Of Label)("lblCurrentSize").Text = "Error", "Error for a file that is no picture")
-            Expect(Find(Of PictureBox)("PictureBox1").Image Is shown AndAlso Not Find(Of Button)("Button1").Enabled, "nothing resized and Save disabled")
+        For Each wrong In {bad, Path.Combine(folder, "missing.jpg")}
+            For Each first In {Nothing, Picture("good.bmp", 400, 300)}
+                If first IsNot Nothing Then Load(first)
+                Dim shown = Find(Of PictureBox)("PictureBox1").Image
+                Load(wrong)
+                Expect(Find(Of Label)("lblCurrentSize").Text = "Error", "Error for " & wrong)
+                Expect(Find(Of PictureBox)("PictureBox1").Image Is shown AndAlso Not Find(Of Button)("Button1").Enabled, "nothing resized and Save disabled")
+            Next
         Next
     End Sub
 
