@@ -54,7 +54,7 @@ Public Class frmMain
         ' bottom edge; a 400 x 300 photo with a 75 x 19 logo gives x = 162, y = 281.
         Dim x As Integer = (result_bm.Width - watermark_bm.Width) \ 2
         Dim y As Integer = (result_bm.Height - watermark_bm.Height) \ 1
-        Dim buyu As String
+        Dim sizeText As String
         DrawWatermark(watermark_bm, result_bm, x, y)
         PictureBox1.Image = result_bm
         ' From here img carries the logo, so ToFile saves the stamped picture.
@@ -65,11 +65,11 @@ Public Class frmMain
         img.Save(ms, ImageFormat.Jpeg)
         Dim dummy As Long
         dummy = ms.Length
-        buyu = dummy.ToString & "Bytes "
+        sizeText = dummy.ToString & "Bytes "
         Dim size As Double
         ' Val reads the leading digits and stops at the first letter, so "41234Bytes " gives
         ' 41234, the JPEG length in bytes.
-        size = Val(buyu)
+        size = Val(sizeText)
         If (size >= 33000) Then
             lblCurrentSize2.ForeColor = Color.Red
         End If
@@ -78,7 +78,7 @@ Public Class frmMain
         If (size <= 32999) Then
             lblCurrentSize2.ForeColor = Color.Green
         End If
-        lblCurrentSize2.Text = "Current Size: " & buyu & "(" & img.Width & "x" & img.Height & ")"
+        lblCurrentSize2.Text = "Current Size: " & sizeText & "(" & img.Width & "x" & img.Height & ")"
     End Sub
     Private Sub ToFile(ByVal filename As String)
         Dim ms As New MemoryStream
