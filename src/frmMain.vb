@@ -22,15 +22,12 @@ Public Class frmMain
             MessageBox.Show("The folder you specified as input and/or output path does not exist. Please, check it and retry.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        Dim dirinpath As String
-        Dim pippo As String = txtINpath.Text
-        FromFile(pippo)
+        FromFile(txtINpath.Text)
         If img Is Nothing Then
             Button1.Enabled = False
             Exit Sub
         End If
         Application.DoEvents()
-        dirinpath = pippo
         Application.DoEvents()
         ' Parsed with en-US rules so the factor uses a dot as decimal separator whatever the
         ' machine culture.
@@ -63,9 +60,7 @@ Public Class frmMain
         ' Encoded the same way as in ToFile, so the size shown is the size the saved file will
         ' have.
         img.Save(ms, ImageFormat.Jpeg)
-        Dim dummy As Long
-        dummy = ms.Length
-        sizeText = dummy.ToString & "Bytes "
+        sizeText = ms.Length.ToString & "Bytes "
         Dim size As Double
         ' Val reads the leading digits and stops at the first letter, so "41234Bytes " gives
         ' 41234, the JPEG length in bytes.
